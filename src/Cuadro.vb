@@ -14,19 +14,21 @@ Partial Public Class cuadro
     Public Const TAMAÑO = 30
 
     'Rectángulos donde se puede realizar la zona de texto que muestra beepers
-    Private Shared LOCATION_2 As Point
-    Private Shared LBL_2 As Point
-    Private Shared SIZE_2 As Point
+    ' Each box is centred in the cell, and the label (TAMAÑO wide, placed inside the box) is
+    ' centred in its box.
+    Private Shared LOCATION_2 As New Point(6, 8)
+    Private Shared LBL_2 As New Point(-6, 0)
+    Private Shared SIZE_2 As New Point(18, 14)
 
-    Private Shared LOCATION_3 As Point
-    Private Shared LBL_3 As Point
-    Private Shared SIZE_3 As Point
-    Private Shared FONT_3 As Font
+    Private Shared LOCATION_3 As New Point(3, 8)
+    Private Shared LBL_3 As New Point(-3, 0)
+    Private Shared SIZE_3 As New Point(24, 14)
+    Private Shared FONT_3 As New Font("Microsoft Sans Serif", 8.25!)
 
-    Private Shared LOCATION_4 As Point
-    Private Shared LBL_4 As Point
-    Private Shared SIZE_4 As Point
-    Private Shared FONT_4 As Font
+    Private Shared LOCATION_4 As New Point(1, 8)
+    Private Shared LBL_4 As New Point(-1, 0)
+    Private Shared SIZE_4 As New Point(28, 14)
+    Private Shared FONT_4 As New Font("Microsoft Sans Serif", 6.75!)
 
     'Cantidad actual de beepers
     Private numBeepers As Integer = 0
@@ -381,7 +383,6 @@ ByVal direccion As Direccion)
 
         AddHandler imagenKarel.MouseClick, AddressOf imgKarel_MouseClick
         AddHandler imgGreen.MouseClick, AddressOf imgKarel_MouseClick
-        AddHandler imgCuadro.MouseClick, AddressOf imgKarel_MouseClick
         AddHandler lblBeepers.MouseClick, AddressOf imgKarel_MouseClick
     End Sub
 

@@ -338,8 +338,8 @@ Public Class Mundo
     'Aqui solo se guarda como trabaja el archivo
     Private Sub actualizaNombreArchivo(ByVal pathMundo As String)
         rutaCompleta = pathMundo
-        ' Only "\" is taken as a separator; a path without one is kept whole as the name.
-        Dim temp As String() = pathMundo.Split("\")
+        ' Both "\" and "/" are taken as separators; a path without one is kept whole as the name.
+        Dim temp As String() = pathMundo.Split("\"c, "/"c)
         Me.nombreArchivo = temp(temp.Length - 1)
     End Sub
 
@@ -357,7 +357,7 @@ Public Class Mundo
             Select Case e.Name
                 'La etiqueta es un monton de zumbadores
                 Case "monton"
-                    Me.ponMontonBeepers(e.Attributes.Item("x").Value, e.Attributes.Item("y").Value, e.Attributes.Item("zumbadores").Value)
+                    Me.ponMontonBeepers(e.Attributes("x").Value, e.Attributes("y").Value, e.Attributes("zumbadores").Value)
                     'La etiqueta es una lista de monton de zumbadores 
                 Case "listamontones"
                     Dim listamontones As String = e.FirstChild.Value
@@ -373,18 +373,18 @@ Public Class Mundo
                     'Es una simple pared
                 Case "pared"
                     Dim x1, y1, x2, y2 As Integer
-                    x1 = e.Attributes.Item("x1").Value
-                    y1 = e.Attributes.Item("y1").Value
+                    x1 = e.Attributes("x1").Value
+                    y1 = e.Attributes("y1").Value
                     ' A missing x2 or y2 repeats x1 or y1.
-                    If e.Attributes.Item("x2") Is Nothing Then
+                    If e.Attributes("x2") Is Nothing Then
                         x2 = x1
                     Else
-                        x2 = e.Attributes.Item("x2").Value
+                        x2 = e.Attributes("x2").Value
                     End If
-                    If e.Attributes.Item("y2") Is Nothing Then
+                    If e.Attributes("y2") Is Nothing Then
                         y2 = y1
                     Else
-                        y2 = e.Attributes.Item("y2").Value
+                        y2 = e.Attributes("y2").Value
                     End If
                     Me.ponParedesDePuntoAPunto(x1, y1, x2, y2)
                     'Es una pared poligonal
@@ -414,7 +414,7 @@ Public Class Mundo
                     'Verifica las paredes abiertas para hacer una pared parcialmente abierta
                     Try
                         Dim abierta As String
-                        abierta = e.Attributes.Item("abierta").Value
+                        abierta = e.Attributes("abierta").Value
                         If abierta.Equals("false", StringComparison.CurrentCultureIgnoreCase) Then
                             Me.ponParedesDePuntoAPunto(x1, y1, termX, termY)
                         End If
@@ -423,12 +423,12 @@ Public Class Mundo
                     End Try
                     'Si es Karel obtiene la posicion, orientacion y bag de Karel
                 Case "karel"
-                    Me.KarelX = e.Attributes.Item("x").Value
+                    Me.KarelX = e.Attributes("x").Value
                     If Me.KarelX < 1 Then Me.KarelX = 1
-                    Me.KarelY = e.Attributes.Item("y").Value
+                    Me.KarelY = e.Attributes("y").Value
                     If Me.KarelY > TAMAÑO Then Me.KarelY = TAMAÑO
                     'Lee la orientacion de Karel
-                    Select Case e.Attributes.Item("orientacion").Value
+                    Select Case e.Attributes("orientacion").Value
                         Case "norte"
                             Me.KarelD = 1
                         Case "sur"
@@ -441,7 +441,7 @@ Public Class Mundo
                             Me.KarelD = 1
                     End Select
                     'Lee el tamaño de la bag
-                    Dim bagTemp As String = e.Attributes.Item("mochila").Value
+                    Dim bagTemp As String = e.Attributes("mochila").Value
                     If bagTemp.ToUpper = "INFINITO" Then
                         Me.bag = INFINITO
                     Else
@@ -453,16 +453,16 @@ Public Class Mundo
         'Lee el programa para obtener la informacion de Karel. 
         Dim prog As XmlNode = doc.GetElementsByTagName("programa")(0)
         If Not prog Is Nothing Then
-            Me.KarelY = CType(prog.Attributes.Item("yKarel").Value, Integer)
-            Me.KarelX = CType(prog.Attributes.Item("xKarel").Value, Integer)
-            Dim bagTemp As String = prog.Attributes.Item("mochilaKarel").Value
+            Me.KarelY = CType(prog.Attributes("yKarel").Value, Integer)
+            Me.KarelX = CType(prog.Attributes("xKarel").Value, Integer)
+            Dim bagTemp As String = prog.Attributes("mochilaKarel").Value
             If bagTemp.ToUpper = "INFINITO" Then
                 Me.bag = INFINITO
             Else
                 Me.bag = CType(bagTemp, Integer)
             End If
             'Lee la orientacion de Karel
-            Select Case prog.Attributes.Item("direccionKarel").Value.ToLower
+            Select Case prog.Attributes("direccionKarel").Value.ToLower
                 Case "norte"
                     Me.KarelD = 1
                 Case "sur"
@@ -554,12 +554,12 @@ Public Class Mundo
                            "<mundo ancho=""" & _
                            TAMAÑO & """ alto=""" & TAMAÑO & """>" & vbCrLf)
         Dim i, j As Integer
-        For i = 1 To TAMAÑO - 1
-            For j = 1 To TAMAÑO - 1
+        For i = 1 To TAMAÑO
+            For j = 1 To TAMAÑO
                 ' Only the north (1) and east (2) bits are written, because the south and west
-                ' bits are mirrored halves rebuilt on load. Row and column TAMAÑO are not
-                ' visited; the outer walls there come back through ponParedes. Example: a
-                ' north wall on cell (3,5) is written as x1=2 y1=5 x2=3.
+                ' bits are mirrored halves rebuilt on load. Every cell is visited, so walls in
+                ' row and column TAMAÑO are kept too. Example: a north wall on cell (3,5) is
+                ' written as x1=2 y1=5 x2=3.
                 If (paredes(i, j) And 1) Then sBuilder.Append("   <pared x1=""" & (i - 1) & """ y1=""" & j & """ x2=""" & i & """/>" & vbCrLf)
                 ' An east wall on cell (i,j) is written as a vertical segment at x=i from j-1
                 ' to j. ponParedesVerticales turns it back into bit 2 on (i,j) and bit 8 on
@@ -656,7 +656,7 @@ Public Class Mundo
     'Realmente revisaFuncionBooleana solo realmente es necesario para el comando B_FB
     Public Function realizaComando(ByVal comand As Comandos) As tipoError
         Select Case comand
-            Case Comandos.B_AVANZA
+            Case Comandos.AVANZA
                 ' A blocked front returns before anything moves or is counted.
                 If revisaFuncionBooleana(Comandos.B_FB) Then Return tipoError.ATRAVESAR_PARED
                 Select Case KarelD
@@ -670,14 +670,14 @@ Public Class Mundo
                         KarelX -= 1
                 End Select
                 nMov += 1
-            Case Comandos.B_GD
+            Case Comandos.GIRAIZQ
                 ' Turning left halves the heading bit: west 8 gives south 4, then east 2, then
                 ' north 1. North 1 gives 0.5, which the Integer assignment rounds to 0
                 ' (banker's rounding), and 0 wraps to west 8.
                 KarelD /= 2
                 If KarelD = 0 Then KarelD = 8
                 nTurns += 1
-            Case Comandos.B_DZ
+            Case Comandos.DEJAZUM
                 ' Errors return before any counter changes. An unlimited bag never decreases,
                 ' and an unlimited pile never grows.
                 If bag <= 0 Then Return tipoError.DEJAR_ZUM
@@ -686,7 +686,7 @@ Public Class Mundo
                     mundo(KarelX, KarelY) += 1
                 End If
                 nPuts += 1
-            Case Comandos.B_CZ
+            Case Comandos.COGEZUM
                 If mundo(KarelX, KarelY) <= 0 Then Return tipoError.COGER_ZUM
                 If mundo(KarelX, KarelY) <> INFINITO Then
                     mundo(KarelX, KarelY) -= 1
@@ -695,7 +695,7 @@ Public Class Mundo
                 ' unlimited from then on.
                 If bag <> INFINITO Then bag += 1
                 nPicks += 1
-            Case Comandos.B_SALIR
+            Case Comandos.APAGATE
                 ' Exit returns without counting toward nTot.
                 Return tipoError.NO_ERROR
         End Select
@@ -716,7 +716,7 @@ Public Class Mundo
                 newDir = KarelD * 2
                 If newDir > 8 Then newDir = 1
                 Return ((paredes(KarelX, KarelY) And newDir) = 0)
-            Case Comandos.B_DBL
+            Case Comandos.B_DB
                 Return Not revisaFuncionBooleana(Comandos.B_DL)
             Case Comandos.B_FL
                 ' Front is clear when the wall bit equal to the heading is unset. This single
@@ -730,31 +730,31 @@ Public Class Mundo
                 newDir = CType(KarelD / 2, Integer)
                 If newDir < 1 Then newDir = 8
                 Return ((paredes(KarelX, KarelY) And newDir) = 0)
-            Case Comandos.B_IBL
+            Case Comandos.B_IB
                 Return Not revisaFuncionBooleana(Comandos.B_IL)
             Case Comandos.B_JAZ
                 Return mundo(KarelX, KarelY) > 0
-            Case Comandos.B_JAZF
+            Case Comandos.B_NJAZ
                 Return Not revisaFuncionBooleana(Comandos.B_JAZ)
             Case Comandos.B_AZELM
                 Return bag > 0
-            Case Comandos.B_AZELMV
+            Case Comandos.B_NZELM
                 Return Not revisaFuncionBooleana(Comandos.B_AZELM)
             Case Comandos.B_OAE
                 Return (KarelD And 2) > 0
-            Case Comandos.B_OAEF
+            Case Comandos.B_NOAE
                 Return Not revisaFuncionBooleana(Comandos.B_OAE)
             Case Comandos.B_OAN
                 Return (KarelD And 1) > 0
-            Case Comandos.B_OANF
+            Case Comandos.B_NOAN
                 Return Not revisaFuncionBooleana(Comandos.B_OAN)
             Case Comandos.B_OAS
                 Return (KarelD And 4) > 0
-            Case Comandos.B_OASF
+            Case Comandos.B_NOAS
                 Return Not revisaFuncionBooleana(Comandos.B_OAS)
             Case Comandos.B_OAO
                 Return (KarelD And 8) > 0
-            Case Comandos.B_OAOF
+            Case Comandos.B_NOAO
                 Return Not revisaFuncionBooleana(Comandos.B_OAO)
         End Select
         ' Any other command reads as False.

@@ -233,7 +233,7 @@ Partial Class Preferencias
         '
         Me.cboOeste.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboOeste.FormattingEnabled = True
-        Me.cboOeste.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo"})
+        Me.cboOeste.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo", "Personalizado"})
         Me.cboOeste.Location = New System.Drawing.Point(455, 97)
         Me.cboOeste.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.cboOeste.Name = "cboOeste"
@@ -263,7 +263,7 @@ Partial Class Preferencias
         '
         Me.cboEste.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboEste.FormattingEnabled = True
-        Me.cboEste.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo"})
+        Me.cboEste.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo", "Personalizado"})
         Me.cboEste.Location = New System.Drawing.Point(455, 15)
         Me.cboEste.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.cboEste.Name = "cboEste"
@@ -293,7 +293,7 @@ Partial Class Preferencias
         '
         Me.cboSur.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboSur.FormattingEnabled = True
-        Me.cboSur.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo"})
+        Me.cboSur.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo", "Personalizado"})
         Me.cboSur.Location = New System.Drawing.Point(59, 98)
         Me.cboSur.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.cboSur.Name = "cboSur"
@@ -323,7 +323,7 @@ Partial Class Preferencias
         '
         Me.cboNorte.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboNorte.FormattingEnabled = True
-        Me.cboNorte.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo"})
+        Me.cboNorte.Items.AddRange(New Object() {"Azul", "Rojo", "Verde", "Amarillo", "Personalizado"})
         Me.cboNorte.Location = New System.Drawing.Point(59, 15)
         Me.cboNorte.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.cboNorte.Name = "cboNorte"

@@ -41,6 +41,8 @@ Partial Class Principal
         Me.mniMundoAnterior = New System.Windows.Forms.ToolStripMenuItem
         Me.mnsMundo2 = New System.Windows.Forms.ToolStripSeparator
         Me.mniPreferenciasMundo = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuAyuda = New System.Windows.Forms.ToolStripMenuItem
+        Me.mniAcercaDe = New System.Windows.Forms.ToolStripMenuItem
         Me.barGeneral = New System.Windows.Forms.ToolStrip
         Me.btnNuevo = New System.Windows.Forms.ToolStripButton
         Me.btnAbrir = New System.Windows.Forms.ToolStripButton
@@ -57,7 +59,7 @@ Partial Class Principal
         '
         'mnuMenu
         '
-        Me.mnuMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuArchivo, Me.mnuMundo})
+        Me.mnuMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuArchivo, Me.mnuMundo, Me.mnuAyuda})
         Me.mnuMenu.Location = New System.Drawing.Point(0, 0)
         Me.mnuMenu.Name = "mnuMenu"
         Me.mnuMenu.Padding = New System.Windows.Forms.Padding(8, 2, 0, 2)
@@ -188,6 +190,19 @@ Partial Class Principal
         Me.mniPreferenciasMundo.Name = "mniPreferenciasMundo"
         Me.mniPreferenciasMundo.Size = New System.Drawing.Size(266, 24)
         Me.mniPreferenciasMundo.Text = "Preferencias..."
+        '
+        'mnuAyuda
+        '
+        Me.mnuAyuda.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mniAcercaDe})
+        Me.mnuAyuda.Name = "mnuAyuda"
+        Me.mnuAyuda.Size = New System.Drawing.Size(57, 24)
+        Me.mnuAyuda.Text = "Ay&uda"
+        '
+        'mniAcercaDe
+        '
+        Me.mniAcercaDe.Name = "mniAcercaDe"
+        Me.mniAcercaDe.Size = New System.Drawing.Size(266, 24)
+        Me.mniAcercaDe.Text = "&Acerca de..."
         '
         'barGeneral
         '
@@ -324,5 +339,7 @@ Partial Class Principal
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SalirToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ctrlTabMundo As PelroLix.NET.tabMundo
+    Friend WithEvents mnuAyuda As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mniAcercaDe As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -127,6 +127,9 @@ Public Class Principal
     End Sub
 
     Private Sub inicializaVisorMundo()
+        ' The viewer starts just below the world toolbar and fills the rest of the client area.
+        POSICION_MUNDO = New Size(0, ctrlTabMundo.Top + ctrlTabMundo.barMundos.Bottom)
+        MARGEN_MUNDO = Size - ClientSize
         ' Situar al mundo,  la esquina superior izquierda
         visorMundoActual.Location = POSICION_MUNDO
         visorMundoActual.Size = Me.Size - margenTabs - POSICION_MUNDO + margenTabs - MARGEN_MUNDO
@@ -143,7 +146,7 @@ Public Class Principal
 
 
 #Region "Menú Ayuda"
-    Private Sub mniAcercaDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mniAcercaDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniAcercaDe.Click
         acercade.ShowDialog()
     End Sub
 
