@@ -200,6 +200,9 @@ Public Class tabMundo
 
         If mundosAbiertos(elegido).mundoModificado Then
 
+            ' The world asked about is shown, and Sí saves the selected world.
+            tabMundosAbiertos.SelectedIndex = elegido
+
             ' The title of a modified world ends in "*", which is cut off before asking.
             nombreMundo = tabMundosAbiertos.TabPages(elegido).Text
             nombreMundo = nombreMundo.Substring(0, nombreMundo.Length - 1)

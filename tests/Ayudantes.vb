@@ -1,6 +1,22 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
+''' Every test class is in this collection, so the main window is disposed on its own thread when
+''' the run ends, not by the finalizer.
+''' </summary>
+<CollectionDefinition("Programa")>
+Public Class ColeccionPrograma
+    Implements ICollectionFixture(Of CierrePrograma)
+End Class
+
+Public Class CierrePrograma
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EnUI(Sub() Programa.Dispose())
+    End Sub
+End Class
+
+''' <summary>
 ''' Runs every test body on one UI thread, answers the program's modal dialogs there, reaches the
 ''' program's private parts and keeps one main window for the whole run: cuadro and Mundo raise
 ''' Shared events, so a second window would react to the first one's clicks.

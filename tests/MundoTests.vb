@@ -1,4 +1,5 @@
 ''' <summary>Mundo: files, clamps, the robot's commands and conditions.</summary>
+<Collection("Programa")>
 Public Class MundoTests
 
     ''' <summary>A world with walls on every edge case, counted and unlimited piles, the robot and its bag.</summary>
