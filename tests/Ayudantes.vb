@@ -98,6 +98,12 @@ Public Module Ayudantes
     Public Function Elegir(ByVal ruta As String) As Action(Of Form)
         Return Sub(f)
                    Controles(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
+                   ' Mono's file view makes thumbnails of images on another thread; closing before it
+                   ' has finished can deadlock, so it gets time first.
+                   For i As Integer = 1 To 25
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(20)
+                   Next
                    Controles(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
                End Sub
     End Function
@@ -150,12 +156,12 @@ Public Module Ayudantes
 
     ''' <summary>
     ''' The program's main window, started once as the program starts it, with a preferencias.xml
-    ''' beside the program asking for a 12 x 16 grid and toggled long walls.
+    ''' beside the program asking for a 12 x 16 grid.
     ''' </summary>
     Public ReadOnly Property Programa As Principal
         Get
             If principalCompartido Is Nothing Then
-                IO.File.WriteAllText(RutaPreferencias, "<preferencias><menus><idioma>español</idioma></menus><mundo><tamaño filas=""12"" columnas=""16""/><pared tipo=""alternar""/></mundo></preferencias>")
+                IO.File.WriteAllText(RutaPreferencias, "<preferencias><menus><idioma>español</idioma></menus><mundo><tamaño filas=""12"" columnas=""16""/></mundo></preferencias>")
                 Argumentos()
                 principalCompartido = New Principal()
                 principalCompartido.Show()

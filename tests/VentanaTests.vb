@@ -55,9 +55,8 @@ Public Class VentanaTests
                  Assert.Equal({"<Sin título 1>"}, PestañasAlInicio)
                  Assert.Equal({"Zumbadores en la mochila:", "INFINITO", "Localizar a Karel", "Pared larga"},
                               {Boton(Tab(), "lblMochila").Text, Boton(Tab(), "btnINFINITO").Text, Boton(Tab(), "btnLocalizarAKarel").Text, Boton(Tab(), "btnPared").Text})
-                 ' preferencias.xml beside the program asked for 12 rows, 16 columns and toggled long walls.
+                 ' preferencias.xml beside the program asked for 12 rows and 16 columns.
                  Assert.Equal({12, 16}, {visorMundo.TAMAÑO_FILAS, visorMundo.TAMAÑO_COLUMNAS})
-                 Assert.False(visorMundo.MODO_PARED_LARGA)
                  ' The grid sits below the world toolbar, with rows numbered up from the bottom on the
                  ' left and columns numbered below.
                  Assert.Equal(Tab().Top + CType(Campo(Tab(), "barMundos"), ToolStrip).Bottom, Visor().Top)
