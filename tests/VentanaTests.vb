@@ -327,9 +327,13 @@ Public Class VentanaTests
                  Dim m As Mundo = MundoNuevo()
                  Elegir(3, 2, PopUpMenuCuadro.mni7)
                  Assert.Equal({7, 7}, {m.mundo(3, 2), CeldaDelMundo(3, 2).beepers})
+                 ' The green box is centred in the cell, and wider for three characters.
+                 Dim caja As PictureBox = Campo(CeldaDelMundo(3, 2), "imgGreen")
+                 Assert.Equal(New Rectangle(6, 8, 18, 14), caja.Bounds)
                  Elegir(3, 2, PopUpMenuCuadro.mniINF)
                  Assert.Equal(Mundo.INFINITO, m.mundo(3, 2))
                  Assert.Equal("INF", Campo(CeldaDelMundo(3, 2), "lblBeepers").Text)
+                 Assert.True(caja.Width > 18 AndAlso caja.Left * 2 + caja.Width = 30)
                  Elegir(3, 2, PopUpMenuCuadro.mni0)
                  Assert.Equal(0, m.mundo(3, 2))
                  Assert.False(Campo(CeldaDelMundo(3, 2), "imgGreen").Visible)
