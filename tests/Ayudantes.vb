@@ -201,11 +201,6 @@ Public Module Ayudantes
         Return Celda(fila, x - CType(Campo(Visor(), "barHorizontal"), HScrollBar).Value)
     End Function
 
-    Public Sub Clic(ByVal celda As cuadro, ByVal boton As MouseButtons, ByVal x As Integer, ByVal y As Integer)
-        celda.imgCuadro_MouseClick(celda, New MouseEventArgs(boton, 1, x, y, 0))
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A new untitled world in a new tab, through Archivo > Nuevo.</summary>
     Public Function MundoNuevo() As Mundo
         Menu("mniNuevo").PerformClick()
