@@ -8,6 +8,8 @@ Public Class PreferenciasTests
 
     ''' <summary>Back to the defaults, with no preferencias.xml beside the program.</summary>
     Private Shared Sub SinPreferencias()
+        ' Applying preferences updates the main window's robot, so the window must have started.
+        Dim ventana As Principal = Programa
         IO.File.Delete(RutaPreferencias)
         Call New PreferenciasXML().aplicarPreferencias()
     End Sub
@@ -23,7 +25,6 @@ Public Class PreferenciasTests
     <Fact>
     Public Sub PreferenciasAbreEnMundoYAceptarGuardaYAplica()
         EnUI(Sub()
-                 Programa.ToString()
                  SinPreferencias()
                  Dim pestaña As String = Nothing
                  Dim reiniciar As Boolean
@@ -65,7 +66,6 @@ Public Class PreferenciasTests
     <Fact>
     Public Sub UnaImagenPropiaDeHasta20PixelesSeGuardaEnBase64()
         EnUI(Sub()
-                 Programa.ToString()
                  SinPreferencias()
                  Dim pequeña As String = Imagen("k20.png", 20, 20)
                  Dim grande As String = Imagen("k21.png", 21, 20)
@@ -102,7 +102,6 @@ Public Class PreferenciasTests
     <Fact>
     Public Sub ExportarImportarYBorrarPreferencias()
         EnUI(Sub()
-                 Programa.ToString()
                  SinPreferencias()
                  Dim exportadas As String = Archivo("exportadas.xml")
                  Using v As New Preferencias()
