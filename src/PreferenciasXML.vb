@@ -112,8 +112,8 @@ Public Class PreferenciasXML
                     Dim config As XmlNode = ctrl.FirstChild
                     If config.Name = "idioma" Then
                         ' Only the first child of menus is read. Any value other than "ingles"
-                        ' leaves español unchanged.
-                        If config.FirstChild.Value = "ingles" Then español = False
+                        ' means Spanish, so a file brings its language either way.
+                        español = (config.FirstChild.Value <> "ingles")
                     End If
                 Case "mundo"
                     For Each child As XmlNode In ctrl.ChildNodes
@@ -199,7 +199,6 @@ Public Class PreferenciasXML
         'menus
         cadena.Append("   <menus>" & vbNewLine & "      <idioma>")
         If español Then
-            ' The loader only looks for "ingles", so this value just keeps the default.
             cadena.Append("español")
         Else
             cadena.Append("ingles")

@@ -103,7 +103,7 @@ Public Class PreferenciasTests
     Public Sub ExportarImportarYBorrarPreferencias()
         EnUI(Sub()
                  SinPreferencias()
-                 Dim exportadas As String = Archivo("exportadas.xml")
+                 Dim exportadas As String = Archivo("exportadas.xml"), españolas As String = Archivo("españolas.xml")
                  Using v As New Preferencias()
                      v.eligeTab(Preferencias.TABS.Exportar)
                      v.Show()
@@ -121,8 +121,19 @@ Public Class PreferenciasTests
                      Campo(v, "btnImportar").PerformClick()
                      Assert.True(Campo(v, "rdbIngles").Checked)
                      Assert.Equal(30D, Campo(v, "nudColumnas").Value)
+                     ' A Spanish file brings Spanish back into an English form. The import dialog is
+                     ' shown again, so the dialog watcher first gets a tick to see it closed.
+                     Threading.Thread.Sleep(100)
+                     Application.DoEvents()
+                     IO.File.WriteAllText(españolas, "<preferencias><menus><idioma>español</idioma></menus></preferencias>")
+                     Respuestas(Ayudantes.Elegir(españolas))
+                     Campo(v, "btnImportar").PerformClick()
+                     Assert.True(Campo(v, "rdbEspañol").Checked)
+                     Assert.False(IO.File.Exists(RutaPreferencias))
+                     Campo(v, "btnAceptar").PerformClick()
                  End Using
-                 Assert.False(IO.File.Exists(RutaPreferencias))
+                 Assert.Equal(Keys.Control Or Keys.G, Atajo("mniGuardar"))
+                 SinPreferencias()
              End Sub)
     End Sub
 
