@@ -147,6 +147,14 @@ Public Class Preferencias
         End If
     End Sub
 
+    Private Sub imgKarel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles imgNorte.Click, imgSur.Click, imgEste.Click, imgOeste.Click
+        ' Only a direction that holds a stored custom image has a resource to drop.
+        If sender Is imgNorte And pref.karelNorte.base64 <> String.Empty Then borrarRecurso(pref.karelNorte, cboNorte)
+        If sender Is imgSur And pref.karelSur.base64 <> String.Empty Then borrarRecurso(pref.karelSur, cboSur)
+        If sender Is imgEste And pref.karelEste.base64 <> String.Empty Then borrarRecurso(pref.karelEste, cboEste)
+        If sender Is imgOeste And pref.karelOeste.base64 <> String.Empty Then borrarRecurso(pref.karelOeste, cboOeste)
+    End Sub
+
     ''' <summary>
     ''' Clearing base64 makes the next custom choice ask for a file again instead of reusing the
     ''' stored image.

@@ -87,14 +87,26 @@ Public Class PreferenciasTests
                  End Using
                  Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(pequeña)), IO.File.ReadAllText(RutaPreferencias))
                  Assert.Equal(New Size(20, 20), KarelDibujable.IMAGEN_ESTE.Size)
-                 ' Opened again, the dialog shows the custom image without asking for a file.
+                 ' Opened again, the dialog shows the custom image without asking for a file. A click
+                 ' on a picture offers to drop a stored image only; after Sí, Personalizado asks again.
+                 Dim otra As String = Imagen("k16.png", 16, 16)
                  Using v As New Preferencias()
                      v.Show()
                      Application.DoEvents()
                      Assert.Equal({4, 4}, {Campo(v, "cboTema").SelectedIndex, Campo(v, "cboEste").SelectedIndex})
                      Assert.Equal(New Size(20, 20), CType(Campo(v, "imgEste"), PictureBox).Image.Size)
+                     Respuestas(Responder(DialogResult.No), Responder(DialogResult.Yes), Ayudantes.Elegir(otra))
+                     Llamar(Campo(v, "imgNorte"), "OnClick", EventArgs.Empty)
+                     Llamar(Campo(v, "imgEste"), "OnClick", EventArgs.Empty)
+                     Assert.Equal(4, Campo(v, "cboEste").SelectedIndex)
+                     Llamar(Campo(v, "imgEste"), "OnClick", EventArgs.Empty)
+                     Assert.Equal(0, Campo(v, "cboEste").SelectedIndex)
+                     Campo(v, "cboEste").SelectedIndex = 4
+                     Assert.Equal(New Size(16, 16), CType(Campo(v, "imgEste"), PictureBox).Image.Size)
+                     Campo(v, "btnAceptar").PerformClick()
                  End Using
-                 Assert.Empty(Mensajes.Skip(2))
+                 Assert.Equal({"¿Deseas borrar el recurso?", "¿Deseas borrar el recurso?"}, Mensajes.Skip(2))
+                 Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(otra)), IO.File.ReadAllText(RutaPreferencias))
                  SinPreferencias()
              End Sub)
     End Sub
