@@ -195,7 +195,7 @@ Public Class Mundo
         fm.nextByte()
         'Termina de leer el nEncabezado, inutil.
 
-        Dim x2, y2, pareds As Integer
+        Dim x2, y2, pareds, zums As Integer
         'Se leen las paredes
         For a = 1 To numeroDeParedes
             ' Each record is 6 bytes: X, Y and a value, each 16-bit little-endian.
@@ -203,9 +203,11 @@ Public Class Mundo
             x2 += fm.nextByte() * 256
             y2 = fm.nextByte()
             y2 += fm.nextByte() * 256
+            ' The value is read whatever X and Y hold, so a record outside the world is skipped
+            ' whole and the records after it stay aligned.
+            pareds = fm.nextByte()
+            pareds += fm.nextByte() * 256
             If x2 > 0 And x2 <= TAMAÑO And y2 > 0 And y2 <= TAMAÑO Then
-                pareds = fm.nextByte()
-                pareds += fm.nextByte() * 256
                 ' Only the four wall bits are kept.
                 pareds = pareds Mod 16
                 ' Each wall is also set on the facing side of the neighbouring cell (north of
@@ -236,9 +238,10 @@ Public Class Mundo
             x2 += fm.nextByte() * 256
             y2 = fm.nextByte()
             y2 += fm.nextByte() * 256
+            zums = fm.nextByte()
+            zums += fm.nextByte() * 256
             If x2 > 0 And x2 <= TAMAÑO And y2 > 0 And y2 <= TAMAÑO Then
-                mundo(x2, y2) = fm.nextByte()
-                mundo(x2, y2) += fm.nextByte() * 256
+                mundo(x2, y2) = zums
                 If mundo(x2, y2) > INFINITO Then mundo(x2, y2) = INFINITO
             End If
         Next
@@ -425,8 +428,10 @@ Public Class Mundo
                 Case "karel"
                     Me.KarelX = e.Attributes("x").Value
                     If Me.KarelX < 1 Then Me.KarelX = 1
+                    If Me.KarelX > TAMAÑO Then Me.KarelX = TAMAÑO
                     Me.KarelY = e.Attributes("y").Value
                     If Me.KarelY > TAMAÑO Then Me.KarelY = TAMAÑO
+                    If Me.KarelY < 1 Then Me.KarelY = 1
                     'Lee la orientacion de Karel
                     Select Case e.Attributes("orientacion").Value
                         Case "norte"
@@ -486,9 +491,9 @@ Public Class Mundo
         xx = CType(x, Integer)
         yy = CType(y, Integer)
         zz = CType(z, Integer)
-        ' Counts above TAMAÑO are capped at TAMAÑO. The -1 test must come before the negative
-        ' clamp, or an unlimited pile would load as 0.
-        If zz > TAMAÑO Then zz = TAMAÑO
+        ' Counts above INFINITO are capped at INFINITO, as in the binary files. The -1 test must
+        ' come before the negative clamp, or an unlimited pile would load as 0.
+        If zz > INFINITO Then zz = INFINITO
         If zz = -1 Then zz = INFINITO
         If zz < 0 Then zz = 0
         Me.mundo(xx, yy) = zz

@@ -191,6 +191,7 @@ Public Class Preferencias
                     End Try
                     ' 20x20 is accepted; 21x20 or 20x21 is rejected and nothing is stored.
                     If ImagenPersonalizada.Width > 20 Or ImagenPersonalizada.Height > 20 Then
+                        ImagenPersonalizada.Dispose()
                         Return "La imagen muy grande, los límites son 20x20 pixeles"
                     End If
                     'puse dimensiones razonables para las imágenes
@@ -232,8 +233,9 @@ Public Class Preferencias
         cboEste.SelectedIndex = CInt(pref.karelEste.color)
         imgOeste.Image = pref.karelOeste.imagen
         cboOeste.SelectedIndex = CInt(pref.karelOeste.color)
-        ' Resets the restart marker to the shared flag, replacing any value set before this call.
-        pref.dimensionesCambiadasTemp = PreferenciasXML.dimensionesCambiadas
+        ' Adds the shared flag to the restart marker, keeping a restart marked before this call,
+        ' such as by btnBorrar.
+        pref.dimensionesCambiadasTemp = pref.dimensionesCambiadasTemp Or PreferenciasXML.dimensionesCambiadas
         ' cargando is cleared before the theme is chosen. A uniform theme then flows through the
         ' direction handlers, which reload each image through cambiaImagen.
         cargando = False

@@ -274,7 +274,7 @@ Partial Class Principal
         'sfdMundo
         '
         Me.sfdMundo.DefaultExt = "kw"
-        Me.sfdMundo.FileName = "Mundo antiguo de karel (*.mdo)|*.mdo|Mundo nuevo de karel (*.kw, *.in)|*.kw; *.in|Tod" & _
+        Me.sfdMundo.Filter = "Mundo antiguo de karel (*.mdo)|*.mdo|Mundo nuevo de karel (*.kw, *.in)|*.kw; *.in|Tod" & _
             "os los archivos (*.*)|*.*"
         Me.sfdMundo.Title = "Guardar mundo de Karel como"
         '

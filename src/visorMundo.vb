@@ -301,7 +301,7 @@ Public Class visorMundo
         If y > 1 Then
             mundoCompleto.actualizaPared(x, y - 1, Direccion.NORTE, pS)
 
-            If fila < MAX_MUNDO Then
+            If fila < repeticionFilas Then
                 mundoDibujado(fila + 1, columna).cambiaPared(Direccion.NORTE, pS)
             End If
         End If
@@ -310,7 +310,7 @@ Public Class visorMundo
         If x < MAX_MUNDO Then
             mundoCompleto.actualizaPared(x + 1, y, Direccion.OESTE, pE)
 
-            If columna < MAX_MUNDO Then
+            If columna < repeticionColumnas Then
                 mundoDibujado(fila, columna + 1).cambiaPared(Direccion.OESTE, pE)
             End If
         End If
@@ -349,11 +349,11 @@ Public Class visorMundo
 
         ' After a resize the old value can lie past the new reachable end; it is pulled back to
         ' it.
-        If barHorizontal.Value >= barHorizontal.Maximum - barHorizontal.LargeChange Then
+        If barHorizontal.Value > barHorizontal.Maximum - barHorizontal.LargeChange + 1 Then
             barHorizontal.Value = barHorizontal.Maximum - barHorizontal.LargeChange + 1
         End If
 
-        If barVertical.Value >= barVertical.Maximum - barVertical.LargeChange Then
+        If barVertical.Value > barVertical.Maximum - barVertical.LargeChange + 1 Then
             barVertical.Value = barVertical.Maximum - barVertical.LargeChange + 1
         End If
     End Sub
@@ -505,7 +505,7 @@ Public Class visorMundo
                     mundoDibujado(filaDibujado, columnaDibujado).cambiaPared(Direccion.NORTE, ponerPared)
                 End If
 
-                If filaDibujado > 0 Then
+                If filaDibujado > 1 Then
                     mundoDibujado(filaDibujado - 1, columnaDibujado).cambiaPared(Direccion.SUR, ponerPared)
                 End If
             End If
@@ -777,8 +777,9 @@ Public Class visorMundo
 
 
     Public Sub cambiaTipoCuadros(ByVal tipo As cuadro.TipoCuadro)
-        For i As Integer = 1 To repeticionFilas
-            For j As Integer = 1 To repeticionColumnas
+        ' Every cell, shown or not, so cells a larger window shows later have the same type.
+        For i As Integer = 1 To TAMAÑO_FILAS
+            For j As Integer = 1 To TAMAÑO_COLUMNAS
                 mundoDibujado(i, j).setTipo(tipo)
             Next
         Next
@@ -870,12 +871,13 @@ Public Class visorMundo
         End If
 
         Dim fila As Integer
-        ' Near the top scrolls to the top rows; otherwise the bar value is -KarelY, clamped to the
-        ' bottom of the world.
+        ' Near the top scrolls to the top rows; otherwise, as for the columns, the row below the
+        ' view is KarelY less half a view, turned into a bar value as getMinimaFilaVisible reads it
+        ' and clamped to the bottom of the world.
         If mundoCompleto.KarelY + repeticionFilas / 2 > visorMundo.MAX_MUNDO Then
             fila = barVertical.Minimum
         Else
-            fila = 0 - mundoCompleto.KarelY
+            fila = 0 - (mundoCompleto.KarelY - repeticionFilas / 2) - barVertical.LargeChange + 1
 
             If fila > barVertical.Maximum - barVertical.LargeChange Then
                 fila = barVertical.Maximum - barVertical.LargeChange + 1

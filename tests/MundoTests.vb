@@ -9,7 +9,7 @@ Public Class MundoTests
         m.paredes(100, 7) = m.paredes(100, 7) Or 1 : m.paredes(100, 8) = m.paredes(100, 8) Or 4
         m.paredes(3, 5) = m.paredes(3, 5) Or 1 : m.paredes(3, 6) = m.paredes(3, 6) Or 4
         m.paredes(2, 2) = m.paredes(2, 2) Or 2 : m.paredes(3, 2) = m.paredes(3, 2) Or 8
-        m.mundo(4, 4) = 7 : m.mundo(100, 100) = Mundo.INFINITO : m.mundo(9, 1) = 1
+        m.mundo(4, 4) = 7 : m.mundo(100, 100) = Mundo.INFINITO : m.mundo(9, 1) = 1 : m.mundo(8, 8) = 150
         m.KarelX = 12 : m.KarelY = 34 : m.KarelD = Direccion.OESTE : m.bag = 321
         Return m
     End Function
@@ -65,9 +65,12 @@ Public Class MundoTests
         EnUI(Sub()
                  ' Bag 70000 does not fit 16 bits; X 0 becomes 1, Y 300 becomes 100, heading 7 becomes east.
                  Dim cabecera As New List(Of Byte)(New Byte(15) {})
-                 cabecera.AddRange({5, 0, 0, 0, 44, 1, 7, 0, 1, 0, 1, 0, 0, 0})
-                 ' A wall record with bits above 15, and a pile of 300 at (2,2).
+                 cabecera.AddRange({5, 0, 0, 0, 44, 1, 7, 0, 2, 0, 2, 0, 0, 0})
+                 ' A wall record outside the world, then one with bits above 15; a pile record outside
+                 ' the world, then a pile of 300 at (2,2).
+                 cabecera.AddRange({0, 0, 0, 0, 2, 0})
                  cabecera.AddRange({3, 0, 3, 0, 17, 0})
+                 cabecera.AddRange({200, 0, 3, 0, 9, 0})
                  cabecera.AddRange({2, 0, 2, 0, 44, 1})
                  IO.File.WriteAllBytes(Archivo("acotado.mdo"), cabecera.ToArray())
                  Dim m As New Mundo()
@@ -93,7 +96,7 @@ Public Class MundoTests
                      "</mundo></mundos></ejecucion>")
                  Dim m As New Mundo()
                  m.abrirMundo(Archivo("otro.kw"))
-                 Assert.Equal({4, Mundo.INFINITO, 100}, {m.mundo(2, 3), m.mundo(5, 6), m.mundo(7, 7)})
+                 Assert.Equal({4, Mundo.INFINITO, 500}, {m.mundo(2, 3), m.mundo(5, 6), m.mundo(7, 7)})
                  ' 0,0 to 0,2 walls the west side, 0,2 to 2,2 the north side, and the closing L runs
                  ' up x=2 and along y=0.
                  Assert.Equal(8 Or 1, m.paredes(1, 2))

@@ -145,6 +145,8 @@ Public Class PreferenciasTests
                      Campo(v, "btnAceptar").PerformClick()
                  End Using
                  Assert.Equal(Keys.Control Or Keys.G, Atajo("mniGuardar"))
+                 ' Borrar changed the columns, so a restart is still due.
+                 Assert.True(PreferenciasXML.dimensionesCambiadas)
                  SinPreferencias()
              End Sub)
     End Sub

@@ -279,6 +279,19 @@ Public Class VentanaTests
                  Pulsar(Visor().karelDib, MouseButtons.Left, 28, 15)
                  Assert.Equal({12 Or 2, 4 Or 8}, {m.paredes(1, 1), m.paredes(2, 1)})
                  Assert.Equal(12 Or 2, CeldaDelMundo(1, 1).paredes)
+                 ' With every cell of the grid shown, the rightmost column and, scrolled up, the bottom
+                 ' row have no screen neighbour beyond them.
+                 Dim filas As Integer = Campo(Visor(), "repeticionFilas"), columnas As Integer = Campo(Visor(), "repeticionColumnas")
+                 Assert.Equal({visorMundo.TAMAÑO_FILAS, visorMundo.TAMAÑO_COLUMNAS}, {filas, columnas})
+                 Pulsar(Celda(1, columnas), MouseButtons.Left, 28, 15)
+                 Assert.Equal({2, 8}, {m.paredes(columnas, filas), m.paredes(columnas + 1, filas)})
+                 Dim vertical As VScrollBar = Campo(Visor(), "barVertical")
+                 vertical.Value -= 1
+                 Visor().dibujaMundo()
+                 Pulsar(Celda(filas, 2), MouseButtons.Left, 15, 28)
+                 Assert.Equal({4, 1}, {m.paredes(2, 2), m.paredes(2, 1) And 1})
+                 vertical.Value += 1
+                 Visor().dibujaMundo()
              End Sub)
     End Sub
 
@@ -427,6 +440,16 @@ Public Class VentanaTests
                  Visor().dibujaMundo()
                  Boton(Tab(), "btnLocalizarAKarel").PerformClick()
                  Assert.Equal(Visor().karelDib.Location, CeldaDelMundo(1, 1).Location)
+                 ' A window too low for LargeChange - 1 rows still brings a middle row into view.
+                 Dim tamaño As Size = Programa.Size
+                 Programa.Size = New Size(800, 430)
+                 Application.DoEvents()
+                 m.KarelX = 5 : m.KarelY = 50
+                 Visor().dibujaMundo()
+                 Boton(Tab(), "btnLocalizarAKarel").PerformClick()
+                 Assert.True(Visor().karelDib.Visible)
+                 Programa.Size = tamaño
+                 Application.DoEvents()
                  Assert.Equal(Keys.Control Or Keys.B, CType(Menu("mniLocalizar"), ToolStripMenuItem).ShortcutKeys)
              End Sub)
     End Sub
@@ -467,13 +490,17 @@ Public Class VentanaTests
                  Assert.Equal(9, CeldaDelMundo(20, 30).beepers)
                  horizontal.Value = 0 : vertical.Value = 1 - vertical.LargeChange
                  Visor().dibujaMundo()
-                 ' A smaller window shows fewer rows, and the viewer keeps to the client area.
+                 ' A smaller window shows fewer rows, and the viewer keeps to the client area; a view one
+                 ' column before the end stays there.
+                 horizontal.Value = horizontal.Maximum - horizontal.LargeChange
                  Dim tamaño As Size = Programa.Size
                  Programa.Size = New Size(800, 430)
                  Application.DoEvents()
                  Assert.Equal(Programa.ClientSize.Height - Visor().Top, Visor().Height)
                  Assert.True(CInt(Campo(Visor(), "repeticionFilas")) < filas)
                  Assert.False(Celda(filas, 1).Visible)
+                 Assert.Equal(horizontal.Maximum - horizontal.LargeChange, horizontal.Value)
+                 horizontal.Value = 0
                  Programa.Size = tamaño
                  Application.DoEvents()
                  Assert.Equal(filas, CInt(Campo(Visor(), "repeticionFilas")))
