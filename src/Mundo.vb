@@ -102,7 +102,7 @@ Public Class Mundo
     End Sub
     'Aqui se abre cualquier tipod de archivo en un mundo.
     'Si la extencion es KarelWeb (*.kw) o Karel Java (*.in), el archivo se toma como XML y se abre con ese formato
-    'Si es decualquier otro tipo, se abre como un archivo .MW
+    'Si es decualquier otro tipo, se abre como un archivo .mdo
     Public Sub abrirMundo(ByVal pathMundo As String)
         If pathMundo.EndsWith(".kw", StringComparison.CurrentCultureIgnoreCase) Or pathMundo.EndsWith(".in", StringComparison.CurrentCultureIgnoreCase) Then
             cargaMundoXML(pathMundo)
@@ -133,7 +133,7 @@ Public Class Mundo
         Return f.Equals(rutaCompleta, StringComparison.CurrentCultureIgnoreCase)
     End Function
 
-    'Aqui se carga un archivo .MW
+    'Aqui se carga un archivo .mdo
     Private Sub cargaMundo(ByVal pathMundo As String)
         'Inicialización de varibles para leer el archivo
         Dim x, y, a As Integer
@@ -186,63 +186,63 @@ Public Class Mundo
         Dim numeroDeParedes As Integer
         numeroDeParedes = fm.nextByte()
         numeroDeParedes += fm.nextByte() * 256
-        'Lee el numero de cols que tiene el mundo
-        Dim numeroCols As Integer
-        numeroCols = fm.nextByte()
-        numeroCols += fm.nextByte() * 256
+        'Lee cuantas pilas de zumbadores se encuentran en el mundo
+        Dim numeroDePilas As Integer
+        numeroDePilas = fm.nextByte()
+        numeroDePilas += fm.nextByte() * 256
         'Inutiles
         fm.nextByte()
         fm.nextByte()
         'Termina de leer el nEncabezado, inutil.
 
-        Dim x2, y2, pareds, zums As Integer
+        Dim pareds, zums As Integer
         'Se leen las paredes
         For a = 1 To numeroDeParedes
             ' Each record is 6 bytes: X, Y and a value, each 16-bit little-endian.
-            x2 = fm.nextByte()
-            x2 += fm.nextByte() * 256
-            y2 = fm.nextByte()
-            y2 += fm.nextByte() * 256
+            x = fm.nextByte()
+            x += fm.nextByte() * 256
+            y = fm.nextByte()
+            y += fm.nextByte() * 256
             ' The value is read whatever X and Y hold, so a record outside the world is skipped
             ' whole and the records after it stay aligned.
             pareds = fm.nextByte()
             pareds += fm.nextByte() * 256
-            If x2 > 0 And x2 <= TAMAÑO And y2 > 0 And y2 <= TAMAÑO Then
+            If x > 0 And x <= TAMAÑO And y > 0 And y <= TAMAÑO Then
                 ' Only the four wall bits are kept.
                 pareds = pareds Mod 16
                 ' Each wall is also set on the facing side of the neighbouring cell (north of
                 ' y is south of y+1, east of x is west of x+1), so both cells agree. A
                 ' neighbour outside 1..TAMAÑO is skipped.
                 If pareds And 1 Then
-                    paredes(x2, y2) = paredes(x2, y2) Or 1
-                    If y2 < TAMAÑO Then paredes(x2, y2 + 1) = paredes(x2, y2 + 1) Or 4
+                    paredes(x, y) = paredes(x, y) Or 1
+                    If y < TAMAÑO Then paredes(x, y + 1) = paredes(x, y + 1) Or 4
                 End If
                 If pareds And 4 Then
-                    paredes(x2, y2) = paredes(x2, y2) Or 4
-                    If y2 > 1 Then paredes(x2, y2 - 1) = paredes(x2, y2 - 1) Or 1
+                    paredes(x, y) = paredes(x, y) Or 4
+                    If y > 1 Then paredes(x, y - 1) = paredes(x, y - 1) Or 1
                 End If
                 If pareds And 2 Then
-                    paredes(x2, y2) = paredes(x2, y2) Or 2
-                    If x2 < TAMAÑO Then paredes(x2 + 1, y2) = paredes(x2 + 1, y2) Or 8
+                    paredes(x, y) = paredes(x, y) Or 2
+                    If x < TAMAÑO Then paredes(x + 1, y) = paredes(x + 1, y) Or 8
                 End If
                 If pareds And 8 Then
-                    paredes(x2, y2) = paredes(x2, y2) Or 8
-                    If x2 > 1 Then paredes(x2 - 1, y2) = paredes(x2 - 1, y2) Or 2
+                    paredes(x, y) = paredes(x, y) Or 8
+                    If x > 1 Then paredes(x - 1, y) = paredes(x - 1, y) Or 2
                 End If
             End If
         Next
 
         'Se leen las pilas de zumbadores
-        For a = 1 To numeroCols
-            x2 = fm.nextByte()
-            x2 += fm.nextByte() * 256
-            y2 = fm.nextByte()
-            y2 += fm.nextByte() * 256
+        For a = 1 To numeroDePilas
+            x = fm.nextByte()
+            x += fm.nextByte() * 256
+            y = fm.nextByte()
+            y += fm.nextByte() * 256
             zums = fm.nextByte()
             zums += fm.nextByte() * 256
-            If x2 > 0 And x2 <= TAMAÑO And y2 > 0 And y2 <= TAMAÑO Then
-                mundo(x2, y2) = zums
-                If mundo(x2, y2) > INFINITO Then mundo(x2, y2) = INFINITO
+            If x > 0 And x <= TAMAÑO And y > 0 And y <= TAMAÑO Then
+                mundo(x, y) = zums
+                If mundo(x, y) > INFINITO Then mundo(x, y) = INFINITO
             End If
         Next
 
@@ -252,7 +252,7 @@ Public Class Mundo
         fm.close()
         actualizaNombreArchivo(pathMundo)
     End Sub
-    'Aqui es donde se guarda un archivo .MW
+    'Aqui es donde se guarda un archivo .mdo
     Private Sub guardaMundo(ByVal pathMundo As String)
         Dim x, y As Integer
         Dim fm As FileManager = New FileManager
@@ -287,20 +287,20 @@ Public Class Mundo
         fm.writeByte(KarelY)
         fm.writeByte(0)
         'Arreglos que tenemos que hacer diferente para que sea compatible con el anterior (*nota)
-        Dim kareld_ As Integer = KarelD
-        If kareld_ = 4 Then kareld_ = 3
-        If kareld_ = 8 Then kareld_ = 4
+        Dim orientacion As Integer = KarelD
+        If orientacion = 4 Then orientacion = 3
+        If orientacion = 8 Then orientacion = 4
         'Guardamos la orientacion ya arreglada
-        fm.writeByte(kareld_)
+        fm.writeByte(orientacion)
         fm.writeByte(0)
         'Numero de paredes
-        Dim nparededs As Integer
+        Dim nparedes As Integer
         ' Border cells are never zero after ponParedes, so they are counted and written as
         ' records too. The count uses the same nonzero test as the loops below, which keeps
         ' the header count equal to the number of 6-byte records.
-        nparededs = cuenta(paredes)
-        fm.writeByte(nparededs Mod 256)
-        fm.writeByte(Math.Floor(nparededs / 256))
+        nparedes = cuenta(paredes)
+        fm.writeByte(nparedes Mod 256)
+        fm.writeByte(Math.Floor(nparedes / 256))
         'Numero de pilas de zumbadores
         Dim nzums As Integer
         nzums = cuenta(mundo)

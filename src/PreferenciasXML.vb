@@ -266,7 +266,7 @@ Public Class PreferenciasXML
     ''' Must run before aplicarPreferencias, or the shared menu items and control are Nothing. The
     ''' references are shared by every instance.
     ''' </summary>
-    Public Shared Sub inicializaReferenias(ByRef abrir As ToolStripMenuItem, ByRef guardar As ToolStripMenuItem, ByRef guardarComo As ToolStripMenuItem, ByRef karel As KarelDibujable)
+    Public Shared Sub inicializaReferencias(ByRef abrir As ToolStripMenuItem, ByRef guardar As ToolStripMenuItem, ByRef guardarComo As ToolStripMenuItem, ByRef karel As KarelDibujable)
         mniAbrir = abrir
         mniGuardar = guardar
         mniGuardarComo = guardarComo

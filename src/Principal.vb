@@ -110,7 +110,7 @@ Public Class Principal
 #Region "Inicializar cuadros de dialogo"
 
     Private Sub cargaPreferencias()
-        PreferenciasXML.inicializaReferenias(mniAbrir, mniGuardar, mniGuardarComo, visorMundoActual.karelDib)
+        PreferenciasXML.inicializaReferencias(mniAbrir, mniGuardar, mniGuardarComo, visorMundoActual.karelDib)
         Dim misPreferencias As New PreferenciasXML()
         misPreferencias.cargaPreferencias()
         misPreferencias.aplicarPreferencias()
