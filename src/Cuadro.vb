@@ -18,16 +18,16 @@ Partial Public Class cuadro
     ' centred in its box.
     Private Shared LOCATION_2 As New Point(6, 8)
     Private Shared LBL_2 As New Point(-6, 0)
-    Private Shared SIZE_2 As New Point(18, 14)
+    Private Shared SIZE_2 As New Size(18, 14)
 
     Private Shared LOCATION_3 As New Point(3, 8)
     Private Shared LBL_3 As New Point(-3, 0)
-    Private Shared SIZE_3 As New Point(24, 14)
+    Private Shared SIZE_3 As New Size(24, 14)
     Private Shared FONT_3 As New Font("Microsoft Sans Serif", 8.25!)
 
     Private Shared LOCATION_4 As New Point(1, 8)
     Private Shared LBL_4 As New Point(-1, 0)
-    Private Shared SIZE_4 As New Point(28, 14)
+    Private Shared SIZE_4 As New Size(28, 14)
     Private Shared FONT_4 As New Font("Microsoft Sans Serif", 6.75!)
 
     'Cantidad actual de beepers
@@ -197,7 +197,7 @@ Partial Public Class cuadro
 
         dibujaParedes()
 
-        RaiseEvent paredClickeada(Me.fila, Me.columna, CType(beepers, Integer), paredes)
+        RaiseEvent paredClickeada(Me.fila, Me.columna, numBeepers, paredes)
     End Sub
     Public Sub cambiaPared(ByVal direccion As Direccion, ByVal visible As Boolean)
         ' Leaves the mask untouched when the wall is already in the requested state. Adding a bit
@@ -221,7 +221,7 @@ Partial Public Class cuadro
         ' With imgGreen as parent, the label draws over the green box, and the LBL_ positions are
         ' relative to that box.
         lblBeepers.Parent = imgGreen
-        Size = New Point(Cuadro.TAMAÑO, Cuadro.TAMAÑO)
+        Size = New Size(TAMAÑO, TAMAÑO)
     End Sub
     Public Sub imgCuadro_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles imgCuadro.MouseClick
 
@@ -248,17 +248,16 @@ Partial Public Class cuadro
         Dim num As Char = CType(sender, System.Windows.Forms.ToolStripMenuItem).Name(3)
         If num = "I" Then
             beepers = cuadro.INFINITO
-            RaiseEvent beepersCambiados(Me.fila, Me.columna, CType(beepers, Integer), paredes)
+            RaiseEvent beepersCambiados(Me.fila, Me.columna, numBeepers, paredes)
         ElseIf num = "N" Then
             ' This does not change the count here; it only reports the square so that a handler of
             ' Nbeepers can set it.
-            RaiseEvent Nbeepers(Me.fila, Me.columna, CType(beepers, Integer), paredes)
+            RaiseEvent Nbeepers(Me.fila, Me.columna, numBeepers, paredes)
 
         Else
             ' Converts the digit character to its value, e.g. "7" is code 55, and 55 - 48 = 7.
-            Dim cantidad As Integer = AscW(num) - 48
-            beepers = CType(cantidad, Object)
-            RaiseEvent beepersCambiados(Me.fila, Me.columna, CType(beepers, Integer), paredes)
+            beepers = AscW(num) - 48
+            RaiseEvent beepersCambiados(Me.fila, Me.columna, numBeepers, paredes)
         End If
 
         removeHandlers()
@@ -377,7 +376,7 @@ ByVal direccion As Direccion)
 
         ' Centres the 20-pixel robot in the 30-pixel square: (30 - 20) / 2 = 5.
         imagenKarel.Location = New System.Drawing.Point(5, 5)
-        imagenKarel.Size = New System.Drawing.Point(TAMAÑO_KAREL, TAMAÑO_KAREL)
+        imagenKarel.Size = New Size(TAMAÑO_KAREL, TAMAÑO_KAREL)
         imagenKarel.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.Controls.Add(imagenKarel)
 

@@ -540,10 +540,8 @@ Public Class Mundo
         ' Endpoints that differ in both x and y give an L shape: a vertical run at x1 from y1
         ' to y2, then a horizontal run at y2 from x1 to x2, meeting at corner (x1,y2).
         If y1 <> y2 And x1 <> x2 Then
-            Dim temp As Integer = y2 'Para asegurarse que se dibujan ambas verticales
-            Dim temp2 As Integer = x1
-            ponParedesVerticales(x1, y1, temp)
-            ponParedesHorizontales(temp2, x2, temp)
+            ponParedesVerticales(x1, y1, y2)
+            ponParedesHorizontales(x1, x2, y2)
         ElseIf y1 = y2 Then
             ponParedesHorizontales(x1, x2, y1)
         ElseIf x1 = x2 Then

@@ -97,10 +97,10 @@ Public Class Preferencias
         ' direction combos, so one index applies to all four.
         If cboTema.SelectedIndex <> 4 Then
             'si no es personalizado
-            cboNorte.SelectedIndex = CInt(cboTema.SelectedIndex)
-            cboSur.SelectedIndex = CInt(cboTema.SelectedIndex)
-            cboEste.SelectedIndex = CInt(cboTema.SelectedIndex)
-            cboOeste.SelectedIndex = CInt(cboTema.SelectedIndex)
+            cboNorte.SelectedIndex = cboTema.SelectedIndex
+            cboSur.SelectedIndex = cboTema.SelectedIndex
+            cboEste.SelectedIndex = cboTema.SelectedIndex
+            cboOeste.SelectedIndex = cboTema.SelectedIndex
             pnlIKarel.Visible = False
         Else
             pnlIKarel.Visible = True
@@ -218,21 +218,21 @@ Public Class Preferencias
             rdbIngles.Checked = True
         End If
 
-        nudFilas.Value = CType(pref.filasVisibles, Decimal)
-        nudColumnas.Value = CType(pref.columnasVisibles, Decimal)
+        nudFilas.Value = pref.filasVisibles
+        nudColumnas.Value = pref.columnasVisibles
         If Me.pref.siemprePonerParedes Then
             rdbPoner.Checked = True
         Else
             rdbAlternar.Checked = True
         End If
         imgNorte.Image = pref.karelNorte.imagen
-        cboNorte.SelectedIndex = CInt(pref.karelNorte.color)
+        cboNorte.SelectedIndex = pref.karelNorte.color
         imgSur.Image = pref.karelSur.imagen
-        cboSur.SelectedIndex = CInt(pref.karelSur.color)
+        cboSur.SelectedIndex = pref.karelSur.color
         imgEste.Image = pref.karelEste.imagen
-        cboEste.SelectedIndex = CInt(pref.karelEste.color)
+        cboEste.SelectedIndex = pref.karelEste.color
         imgOeste.Image = pref.karelOeste.imagen
-        cboOeste.SelectedIndex = CInt(pref.karelOeste.color)
+        cboOeste.SelectedIndex = pref.karelOeste.color
         ' Adds the shared flag to the restart marker, keeping a restart marked before this call,
         ' such as by btnBorrar.
         pref.dimensionesCambiadasTemp = pref.dimensionesCambiadasTemp Or PreferenciasXML.dimensionesCambiadas

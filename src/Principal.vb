@@ -11,7 +11,6 @@ Public Class Principal
 
     Private visorMundoActual As New visorMundo()
 
-    Private margenTabs As Size
     Private Shared POSICION_MUNDO As Size
     Private Shared MARGEN_MUNDO As Size
 
@@ -69,10 +68,9 @@ Public Class Principal
             Exit Sub
         End If
 
-        ' margenTabs is subtracted and added back, so it cancels. The result is Size minus
-        ' POSICION_MUNDO minus MARGEN_MUNDO. For example, 1000x600 minus 10x60 minus 20x40 gives
-        ' 970x500.
-        visorMundoActual.Size = Me.Size - margenTabs - POSICION_MUNDO + margenTabs - MARGEN_MUNDO
+        ' The viewer takes the window's size less POSICION_MUNDO and MARGEN_MUNDO. For example,
+        ' 1000x600 minus 10x60 minus 20x40 gives 970x500.
+        visorMundoActual.Size = Me.Size - POSICION_MUNDO - MARGEN_MUNDO
         visorMundoActual.dimensionaMundo()
 
     End Sub
@@ -132,7 +130,7 @@ Public Class Principal
         MARGEN_MUNDO = Size - ClientSize
         ' Situar al mundo,  la esquina superior izquierda
         visorMundoActual.Location = POSICION_MUNDO
-        visorMundoActual.Size = Me.Size - margenTabs - POSICION_MUNDO + margenTabs - MARGEN_MUNDO
+        visorMundoActual.Size = Me.Size - POSICION_MUNDO - MARGEN_MUNDO
         ' ctrlTabMundo is docked Fill, so the viewer has to be brought to the front to be drawn
         ' above it.
         Me.Controls.Add(visorMundoActual)

@@ -126,8 +126,6 @@ Public Class tabMundo
     ''' </summary>
     Private Function cerrarMundo(ByVal aBorrar As Integer) As Boolean
 
-        Dim mundoCerrado As Mundo = mundosAbiertos(aBorrar)
-
         If Not validaCerrarMundo(aBorrar) Then Return False
 
         ' The new world is added at the end before removing, so aBorrar stays valid and at least

@@ -333,10 +333,10 @@ Public Class visorMundo
 
     Private Sub dibujaBarras(ByVal repeticionFilas As Integer, ByVal repeticionColumnas As Integer)
 
-        barHorizontal.Size = New Point(repeticionColumnas * TAMAÑO_CUADRO, barHorizontal.Height)
+        barHorizontal.Size = New Size(repeticionColumnas * TAMAÑO_CUADRO, barHorizontal.Height)
         barHorizontal.Location = New Point(TAMAÑO_CUADRO, barHorizontal.Location.Y)
 
-        barVertical.Size = New Point(barVertical.Width, repeticionFilas * TAMAÑO_CUADRO)
+        barVertical.Size = New Size(barVertical.Width, repeticionFilas * TAMAÑO_CUADRO)
         barVertical.Location = New Point(repeticionColumnas * TAMAÑO_CUADRO + TAMAÑO_CUADRO, barHorizontal.Height + barHorizontal.Location.Y)
 
         ' Sets Maximum so that the largest value the user can reach, Maximum - LargeChange + 1, is
@@ -403,7 +403,6 @@ Public Class visorMundo
     Private Sub dibujaNumeros()
         Dim y As Integer
         Dim x As Integer
-        Dim jMin As Integer
 
         'Numeros Fila
         y = barHorizontal.Height + barHorizontal.Location.Y
@@ -424,8 +423,7 @@ Public Class visorMundo
         'Numeros Columna
         x = TAMAÑO_CUADRO
         y = repeticionFilas * TAMAÑO_CUADRO + barHorizontal.Height + barHorizontal.Location.Y
-        jMin = 1
-        For j As Integer = jMin To TAMAÑO_COLUMNAS
+        For j As Integer = 1 To TAMAÑO_COLUMNAS
             If j <= repeticionColumnas Then
 
                 mundoDibujado(0, j).Location = New Point(x, y)
@@ -829,10 +827,9 @@ Public Class visorMundo
 
         Dim x As Integer
         Dim y As Integer = repeticionFilas + getMinimaFilaVisible()
-        Dim columnaInicio = barHorizontal.Value + 1
 
         For i As Integer = 1 To repeticionFilas
-            x = columnaInicio
+            x = barHorizontal.Value + 1
 
             For j As Integer = 1 To repeticionColumnas
                 mundoDibujado(i, j).beepers = mundoCompleto.mundo(x, y)
@@ -845,7 +842,6 @@ Public Class visorMundo
                 x += 1
             Next
 
-            columnaInicio = barHorizontal.Value + 1
             y -= 1
         Next
 
