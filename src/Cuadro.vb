@@ -6,7 +6,7 @@ Partial Public Class cuadro
     ''' <summary>
     ''' Sentinel for an unlimited count; it is shown as "INF" instead of the number.
     ''' </summary>
-    Private Const INFINITO As Integer = 65535
+    Private Const INFINITO As Integer = Mundo.INFINITO
 
     ''' <summary>
     ''' The designer sizes the control and the wall image with this value.

@@ -96,7 +96,7 @@ Public Class Mundo
         ' A new world starts at (1,1) facing north with an empty bag and only the outer walls.
         KarelX = 1
         KarelY = 1
-        KarelD = 1
+        KarelD = Direccion.NORTE
         ponParedes()
         bag = 0
     End Sub
@@ -177,10 +177,10 @@ Public Class Mundo
         ' Headings above 4 are taken mod 5, and 0 becomes north. Example: 7 gives 2 (east); 5
         ' gives 0, then 1.
         If KarelD > 4 Then KarelD = KarelD Mod 5
-        If KarelD = 0 Then KarelD = 1
+        If KarelD = 0 Then KarelD = Direccion.NORTE
         'Arreglo necesario en las orientaciones (*nota)
-        If KarelD = 4 Then KarelD = 8 'ESTO ES POR UN ORDEN ESPECIAL EN LAS DIRECCIONES DE KAREL.
-        If KarelD = 3 Then KarelD = 4 'VER LA DOCUMENTACION (*NOTA1)
+        If KarelD = 4 Then KarelD = Direccion.OESTE 'ESTO ES POR UN ORDEN ESPECIAL EN LAS DIRECCIONES DE KAREL.
+        If KarelD = 3 Then KarelD = Direccion.SUR 'VER LA DOCUMENTACION (*NOTA1)
 
         'Lee cuantas paredes se enuentran en el mundo
         Dim numeroDeParedes As Integer
@@ -213,21 +213,21 @@ Public Class Mundo
                 ' Each wall is also set on the facing side of the neighbouring cell (north of
                 ' y is south of y+1, east of x is west of x+1), so both cells agree. A
                 ' neighbour outside 1..TAMAÑO is skipped.
-                If pareds And 1 Then
-                    paredes(x, y) = paredes(x, y) Or 1
-                    If y < TAMAÑO Then paredes(x, y + 1) = paredes(x, y + 1) Or 4
+                If pareds And Direccion.NORTE Then
+                    paredes(x, y) = paredes(x, y) Or Direccion.NORTE
+                    If y < TAMAÑO Then paredes(x, y + 1) = paredes(x, y + 1) Or Direccion.SUR
                 End If
-                If pareds And 4 Then
-                    paredes(x, y) = paredes(x, y) Or 4
-                    If y > 1 Then paredes(x, y - 1) = paredes(x, y - 1) Or 1
+                If pareds And Direccion.SUR Then
+                    paredes(x, y) = paredes(x, y) Or Direccion.SUR
+                    If y > 1 Then paredes(x, y - 1) = paredes(x, y - 1) Or Direccion.NORTE
                 End If
-                If pareds And 2 Then
-                    paredes(x, y) = paredes(x, y) Or 2
-                    If x < TAMAÑO Then paredes(x + 1, y) = paredes(x + 1, y) Or 8
+                If pareds And Direccion.ESTE Then
+                    paredes(x, y) = paredes(x, y) Or Direccion.ESTE
+                    If x < TAMAÑO Then paredes(x + 1, y) = paredes(x + 1, y) Or Direccion.OESTE
                 End If
-                If pareds And 8 Then
-                    paredes(x, y) = paredes(x, y) Or 8
-                    If x > 1 Then paredes(x - 1, y) = paredes(x - 1, y) Or 2
+                If pareds And Direccion.OESTE Then
+                    paredes(x, y) = paredes(x, y) Or Direccion.OESTE
+                    If x > 1 Then paredes(x - 1, y) = paredes(x - 1, y) Or Direccion.ESTE
                 End If
             End If
         Next
@@ -288,8 +288,8 @@ Public Class Mundo
         fm.writeByte(0)
         'Arreglos que tenemos que hacer diferente para que sea compatible con el anterior (*nota)
         Dim orientacion As Integer = KarelD
-        If orientacion = 4 Then orientacion = 3
-        If orientacion = 8 Then orientacion = 4
+        If orientacion = Direccion.SUR Then orientacion = 3
+        If orientacion = Direccion.OESTE Then orientacion = 4
         'Guardamos la orientacion ya arreglada
         fm.writeByte(orientacion)
         fm.writeByte(0)
@@ -435,15 +435,15 @@ Public Class Mundo
                     'Lee la orientacion de Karel
                     Select Case e.Attributes("orientacion").Value
                         Case "norte"
-                            Me.KarelD = 1
+                            Me.KarelD = Direccion.NORTE
                         Case "sur"
-                            Me.KarelD = 4
+                            Me.KarelD = Direccion.SUR
                         Case "este"
-                            Me.KarelD = 2
+                            Me.KarelD = Direccion.ESTE
                         Case "oeste"
-                            Me.KarelD = 8
+                            Me.KarelD = Direccion.OESTE
                         Case Else
-                            Me.KarelD = 1
+                            Me.KarelD = Direccion.NORTE
                     End Select
                     'Lee el tamaño de la bag
                     Dim bagTemp As String = e.Attributes("mochila").Value
@@ -469,15 +469,15 @@ Public Class Mundo
             'Lee la orientacion de Karel
             Select Case prog.Attributes("direccionKarel").Value.ToLower
                 Case "norte"
-                    Me.KarelD = 1
+                    Me.KarelD = Direccion.NORTE
                 Case "sur"
-                    Me.KarelD = 4
+                    Me.KarelD = Direccion.SUR
                 Case "este"
-                    Me.KarelD = 2
+                    Me.KarelD = Direccion.ESTE
                 Case "oeste"
-                    Me.KarelD = 8
+                    Me.KarelD = Direccion.OESTE
                 Case Else
-                    Me.KarelD = 1
+                    Me.KarelD = Direccion.NORTE
             End Select
         End If
         ' Walls are ORed into the arrays without clearing them, and this restores the outer
@@ -512,8 +512,8 @@ Public Class Mundo
         ' to 3 sets bit 2 on (2,1)..(2,3) and bit 8 on (3,1)..(3,3).
         For i = yI + 1 To yF
             If i <= TAMAÑO And i > 0 Then
-                Me.paredes(x, i) = Me.paredes(x, i) Or 2
-                If x + 1 <= TAMAÑO And x + 1 > 0 Then Me.paredes(x + 1, i) = Me.paredes(x + 1, i) Or 8
+                Me.paredes(x, i) = Me.paredes(x, i) Or Direccion.ESTE
+                If x + 1 <= TAMAÑO And x + 1 > 0 Then Me.paredes(x + 1, i) = Me.paredes(x + 1, i) Or Direccion.OESTE
             End If
         Next
     End Sub
@@ -530,8 +530,8 @@ Public Class Mundo
         ' cells 1..3 of row 2 and south on cells 1..3 of row 3.
         For i = xI + 1 To xF
             If i <= TAMAÑO And i > 0 Then
-                Me.paredes(i, y) = Me.paredes(i, y) Or 1
-                If y + 1 <= TAMAÑO And y + 1 > 0 Then Me.paredes(i, y + 1) = Me.paredes(i, y + 1) Or 4
+                Me.paredes(i, y) = Me.paredes(i, y) Or Direccion.NORTE
+                If y + 1 <= TAMAÑO And y + 1 > 0 Then Me.paredes(i, y + 1) = Me.paredes(i, y + 1) Or Direccion.SUR
             End If
         Next
     End Sub
@@ -563,11 +563,11 @@ Public Class Mundo
                 ' bits are mirrored halves rebuilt on load. Every cell is visited, so walls in
                 ' row and column TAMAÑO are kept too. Example: a north wall on cell (3,5) is
                 ' written as x1=2 y1=5 x2=3.
-                If (paredes(i, j) And 1) Then sBuilder.Append("   <pared x1=""" & (i - 1) & """ y1=""" & j & """ x2=""" & i & """/>" & vbCrLf)
+                If (paredes(i, j) And Direccion.NORTE) Then sBuilder.Append("   <pared x1=""" & (i - 1) & """ y1=""" & j & """ x2=""" & i & """/>" & vbCrLf)
                 ' An east wall on cell (i,j) is written as a vertical segment at x=i from j-1
                 ' to j. ponParedesVerticales turns it back into bit 2 on (i,j) and bit 8 on
                 ' (i+1,j).
-                If (paredes(i, j) And 2) Then sBuilder.Append("   <pared x1=""" & i & """ y1=""" & j & """ y2=""" & (j - 1) & """/>" & vbCrLf)
+                If (paredes(i, j) And Direccion.ESTE) Then sBuilder.Append("   <pared x1=""" & i & """ y1=""" & j & """ y2=""" & (j - 1) & """/>" & vbCrLf)
             Next
         Next
         For i = 1 To TAMAÑO
@@ -583,13 +583,13 @@ Public Class Mundo
         If isKW Then
             sBuilder.Append("   <karel x=""" & KarelX & """ y=""" & KarelY & """ mochila=""" & bagString & """ orientacion=""")
             Select Case KarelD
-                Case 1
+                Case Direccion.NORTE
                     sBuilder.Append("norte")
-                Case 2
+                Case Direccion.ESTE
                     sBuilder.Append("este")
-                Case 8
+                Case Direccion.OESTE
                     sBuilder.Append("oeste")
-                Case 4
+                Case Direccion.SUR
                     sBuilder.Append("sur")
             End Select
             sBuilder.Append("""/>" & vbCrLf)
@@ -598,13 +598,13 @@ Public Class Mundo
         If Not isKW Then
             sBuilder.Append("<programas tipoEjecucion=""CONTINUA"" intruccionesCambioContexto=""1"" milisegundosParaPasoAutomatico=""0""><programa nombre=""p1"" ruta=""{$2$}"" mundoDeEjecucion=""mundo_0"" xKarel=""" & KarelX & """ yKarel=""" & KarelY & """ direccionKarel=""")
             Select Case KarelD
-                Case 1
+                Case Direccion.NORTE
                     sBuilder.Append("NORTE")
-                Case 2
+                Case Direccion.ESTE
                     sBuilder.Append("ESTE")
-                Case 8
+                Case Direccion.OESTE
                     sBuilder.Append("OESTE")
-                Case 4
+                Case Direccion.SUR
                     sBuilder.Append("SUR")
             End Select
             sBuilder.Append(""" mochilaKarel=""" & bagString & """><despliega tipo=""MUNDO""></despliega><despliega tipo=""POSICION""></despliega></programa></programas>")
@@ -648,10 +648,10 @@ Public Class Mundo
     Private Sub ponParedes()
         Dim i As Integer
         For i = 1 To TAMAÑO
-            paredes(1, i) = paredes(1, i) Or 8
-            paredes(TAMAÑO, i) = paredes(TAMAÑO, i) Or 2
-            paredes(i, 1) = paredes(i, 1) Or 4
-            paredes(i, TAMAÑO) = paredes(i, TAMAÑO) Or 1
+            paredes(1, i) = paredes(1, i) Or Direccion.OESTE
+            paredes(TAMAÑO, i) = paredes(TAMAÑO, i) Or Direccion.ESTE
+            paredes(i, 1) = paredes(i, 1) Or Direccion.SUR
+            paredes(i, TAMAÑO) = paredes(i, TAMAÑO) Or Direccion.NORTE
         Next
     End Sub
 
@@ -663,13 +663,13 @@ Public Class Mundo
                 ' A blocked front returns before anything moves or is counted.
                 If revisaFuncionBooleana(Comandos.B_FB) Then Return tipoError.ATRAVESAR_PARED
                 Select Case KarelD
-                    Case 1
+                    Case Direccion.NORTE
                         KarelY += 1
-                    Case 2
+                    Case Direccion.ESTE
                         KarelX += 1
-                    Case 4
+                    Case Direccion.SUR
                         KarelY -= 1
-                    Case 8
+                    Case Direccion.OESTE
                         KarelX -= 1
                 End Select
                 nMov += 1
@@ -678,7 +678,7 @@ Public Class Mundo
                 ' north 1. North 1 gives 0.5, which the Integer assignment rounds to 0
                 ' (banker's rounding), and 0 wraps to west 8.
                 KarelD /= 2
-                If KarelD = 0 Then KarelD = 8
+                If KarelD = 0 Then KarelD = Direccion.OESTE
                 nTurns += 1
             Case Comandos.DEJAZUM
                 ' Errors return before any counter changes. An unlimited bag never decreases,
@@ -717,7 +717,7 @@ Public Class Mundo
                 ' Right of the heading is its bit doubled; 8*2 = 16 wraps to 1, so when facing
                 ' west the north wall is tested.
                 newDir = KarelD * 2
-                If newDir > 8 Then newDir = 1
+                If newDir > Direccion.OESTE Then newDir = Direccion.NORTE
                 Return ((paredes(KarelX, KarelY) And newDir) = 0)
             Case Comandos.B_DB
                 Return Not revisaFuncionBooleana(Comandos.B_DL)
@@ -731,7 +731,7 @@ Public Class Mundo
                 ' Left of the heading is its bit halved; 1/2 rounds to 0 and wraps to 8, so
                 ' when facing north the west wall is tested.
                 newDir = CType(KarelD / 2, Integer)
-                If newDir < 1 Then newDir = 8
+                If newDir < Direccion.NORTE Then newDir = Direccion.OESTE
                 Return ((paredes(KarelX, KarelY) And newDir) = 0)
             Case Comandos.B_IB
                 Return Not revisaFuncionBooleana(Comandos.B_IL)
@@ -744,19 +744,19 @@ Public Class Mundo
             Case Comandos.B_NZELM
                 Return Not revisaFuncionBooleana(Comandos.B_AZELM)
             Case Comandos.B_OAE
-                Return (KarelD And 2) > 0
+                Return (KarelD And Direccion.ESTE) > 0
             Case Comandos.B_NOAE
                 Return Not revisaFuncionBooleana(Comandos.B_OAE)
             Case Comandos.B_OAN
-                Return (KarelD And 1) > 0
+                Return (KarelD And Direccion.NORTE) > 0
             Case Comandos.B_NOAN
                 Return Not revisaFuncionBooleana(Comandos.B_OAN)
             Case Comandos.B_OAS
-                Return (KarelD And 4) > 0
+                Return (KarelD And Direccion.SUR) > 0
             Case Comandos.B_NOAS
                 Return Not revisaFuncionBooleana(Comandos.B_OAS)
             Case Comandos.B_OAO
-                Return (KarelD And 8) > 0
+                Return (KarelD And Direccion.OESTE) > 0
             Case Comandos.B_NOAO
                 Return Not revisaFuncionBooleana(Comandos.B_OAO)
         End Select

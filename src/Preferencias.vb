@@ -93,9 +93,9 @@ Public Class Preferencias
     End Sub
 
     Private Sub cboTema_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTema.SelectedIndexChanged
-        ' Index 4 is "Personalizado". The first four theme items use the same order as the
-        ' direction combos, so one index applies to all four.
-        If cboTema.SelectedIndex <> 4 Then
+        ' Index ColorKarel.OTRO (4) is "Personalizado". The first four theme items use the same
+        ' order as the direction combos, so one index applies to all four.
+        If cboTema.SelectedIndex <> ColorKarel.OTRO Then
             'si no es personalizado
             cboNorte.SelectedIndex = cboTema.SelectedIndex
             cboSur.SelectedIndex = cboTema.SelectedIndex
@@ -173,7 +173,7 @@ Public Class Preferencias
     ''' </summary>
     Private Function cambiaImagen(ByRef karel As PreferenciasXML.ImagenKarel, ByRef combo As ComboBox, ByRef imagen As PictureBox, ByRef imagenes() As Image) As String
         Dim ImagenPersonalizada As Image = Nothing
-        If combo.SelectedIndex <> 4 Then
+        If combo.SelectedIndex <> ColorKarel.OTRO Then
             imagen.Image = imagenes(combo.SelectedIndex)
             karel.imagen = imagen.Image
             karel.color = CType(combo.SelectedIndex, ColorKarel)
@@ -190,7 +190,7 @@ Public Class Preferencias
                         Return "El archivo que elegiste no es una imagen"
                     End Try
                     ' 20x20 is accepted; 21x20 or 20x21 is rejected and nothing is stored.
-                    If ImagenPersonalizada.Width > 20 Or ImagenPersonalizada.Height > 20 Then
+                    If ImagenPersonalizada.Width > KarelDibujable.TAMAÑO_KAREL Or ImagenPersonalizada.Height > KarelDibujable.TAMAÑO_KAREL Then
                         ImagenPersonalizada.Dispose()
                         Return "La imagen muy grande, los límites son 20x20 pixeles"
                     End If
@@ -244,7 +244,7 @@ Public Class Preferencias
         If cboNorte.SelectedIndex = cboSur.SelectedIndex And cboNorte.SelectedIndex = cboEste.SelectedIndex And cboNorte.SelectedIndex = cboOeste.SelectedIndex Then
             cboTema.SelectedIndex = cboNorte.SelectedIndex
         Else
-            cboTema.SelectedIndex = 4
+            cboTema.SelectedIndex = ColorKarel.OTRO
         End If
     End Sub
 

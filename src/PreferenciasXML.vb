@@ -125,9 +125,9 @@ Public Class PreferenciasXML
                                 ' filas="3" becomes 10.
                                 Dim filas As Integer = child.Attributes("filas").Value
                                 Dim columnas As Integer = child.Attributes("columnas").Value
-                                If filas > 100 Then filas = 100
+                                If filas > Mundo.TAMAÑO Then filas = Mundo.TAMAÑO
                                 If filas < FILAS_MINIMAS Then filas = FILAS_MINIMAS
-                                If columnas > 100 Then columnas = 100
+                                If columnas > Mundo.TAMAÑO Then columnas = Mundo.TAMAÑO
                                 If columnas < COLUMNAS_MINIMAS Then columnas = COLUMNAS_MINIMAS
                                 filasVisibles = filas
                                 columnasVisibles = columnas

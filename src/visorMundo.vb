@@ -16,8 +16,8 @@ Public Class visorMundo
     ''' </summary>
     Public Shared TAMAÑO_FILAS As Integer = 20
     Public Shared TAMAÑO_COLUMNAS As Integer = 40
-    Private Const TAMAÑO_CUADRO As Integer = 30
-    Private Const MAX_MUNDO As Integer = 100
+    Private Const TAMAÑO_CUADRO As Integer = cuadro.TAMAÑO
+    Private Const MAX_MUNDO As Integer = Mundo.TAMAÑO
     Private Const FILAS_QUITAR As Integer = 2
     Private Const COLUMNAS_QUITAR As Integer = 2
 
@@ -165,10 +165,10 @@ Public Class visorMundo
     Private Sub actualizaParedes(ByVal fila As Integer, ByVal columna As Integer, ByVal paredes As Integer)
         Dim x As Integer = barHorizontal.Value + columna
         Dim y As Integer = repeticionFilas + getMinimaFilaVisible() - fila + 1
-        Dim pN As Boolean = (paredes And &H1) > 0
-        Dim pS As Boolean = (paredes And &H4) > 0
-        Dim pE As Boolean = (paredes And &H2) > 0
-        Dim pO As Boolean = (paredes And &H8) > 0
+        Dim pN As Boolean = (paredes And Direccion.NORTE) > 0
+        Dim pS As Boolean = (paredes And Direccion.SUR) > 0
+        Dim pE As Boolean = (paredes And Direccion.ESTE) > 0
+        Dim pO As Boolean = (paredes And Direccion.OESTE) > 0
 
         If paredLarga Then
 
@@ -181,7 +181,7 @@ Public Class visorMundo
             ' The side that changed is found by comparing with the stored mask. A horizontal wall
             ' is recorded by the lower cell's north side and a vertical wall by the left cell's
             ' east side, which is why _y or _x steps back for south and west.
-            If ((pAnterior And &H4) > 0) <> pS Then
+            If ((pAnterior And Direccion.SUR) > 0) <> pS Then
                 esHorizontal = True
                 _y -= 1
 
@@ -189,36 +189,36 @@ Public Class visorMundo
                 ' clicks only add walls.
                 If MODO_PARED_LARGA And pS = False Then
                     pS = True
-                    paredes += &H4
+                    paredes += Direccion.SUR
                     mundoDibujado(fila, columna).cambiaPared(Direccion.SUR, True)
                 End If
             End If
 
 
-            If ((pAnterior And &H1) > 0) <> pN Then
+            If ((pAnterior And Direccion.NORTE) > 0) <> pN Then
                 esHorizontal = True
 
                 If MODO_PARED_LARGA And pN = False Then
                     pN = True
-                    paredes += 1
+                    paredes += Direccion.NORTE
                     mundoDibujado(fila, columna).cambiaPared(Direccion.NORTE, True)
                 End If
             End If
-            If ((pAnterior And &H8) > 0) <> pO Then
+            If ((pAnterior And Direccion.OESTE) > 0) <> pO Then
                 esHorizontal = False
                 _x -= 1
                 If MODO_PARED_LARGA And pO = False Then
                     pO = True
-                    paredes += &H8
+                    paredes += Direccion.OESTE
                     mundoDibujado(fila, columna).cambiaPared(Direccion.OESTE, True)
                 End If
             End If
 
-            If ((pAnterior And &H2) > 0) <> pE Then
+            If ((pAnterior And Direccion.ESTE) > 0) <> pE Then
                 esHorizontal = False
                 If MODO_PARED_LARGA And pE = False Then
                     pE = True
-                    paredes += &H2
+                    paredes += Direccion.ESTE
                     mundoDibujado(fila, columna).cambiaPared(Direccion.ESTE, True)
                 End If
             End If
@@ -264,25 +264,25 @@ Public Class visorMundo
         ' Cells on the world border always keep their outer wall; a click cannot remove it.
         If y = 1 And pS = False Then
             pS = True
-            paredes += &H4
+            paredes += Direccion.SUR
             mundoDibujado(fila, columna).cambiaPared(Direccion.SUR, True)
         End If
 
         If y = MAX_MUNDO And pN = False Then
             pN = True
-            paredes += &H1
+            paredes += Direccion.NORTE
             mundoDibujado(fila, columna).cambiaPared(Direccion.NORTE, True)
         End If
 
         If x = 1 And pO = False Then
             pO = True
-            paredes += &H8
+            paredes += Direccion.OESTE
             mundoDibujado(fila, columna).cambiaPared(Direccion.OESTE, True)
         End If
 
         If x = MAX_MUNDO And pE = False Then
             pE = True
-            paredes += &H2
+            paredes += Direccion.ESTE
             mundoDibujado(fila, columna).cambiaPared(Direccion.ESTE, True)
         End If
 
@@ -463,8 +463,8 @@ Public Class visorMundo
         Dim filaDibujado As Integer = repeticionFilas + getMinimaFilaVisible() - y + 1
         Dim columnaDibujado As Integer = xInicio - barHorizontal.Value
 
-        Dim opSurYAnterior As Integer = 1
-        Dim opSurYSiguiente As Integer = 4
+        Dim opSurYAnterior As Integer = Direccion.NORTE
+        Dim opSurYSiguiente As Integer = Direccion.SUR
 
         Dim poner As Boolean = False
 
@@ -480,12 +480,12 @@ Public Class visorMundo
         columnaDibujado = columnaDibujado + 1
         For x As Integer = xInicio + 1 To xFin - 1
 
-            Dim cambiarMundo As Boolean = (mundoCompleto.paredes(x, y) And &H1) = 0
+            Dim cambiarMundo As Boolean = (mundoCompleto.paredes(x, y) And Direccion.NORTE) = 0
             Dim ponerPared As Boolean
             If cambiarMundo Then
 
-                mundoCompleto.paredes(x, y) += 1
-                mundoCompleto.paredes(x, y + 1) += 4
+                mundoCompleto.paredes(x, y) += Direccion.NORTE
+                mundoCompleto.paredes(x, y + 1) += Direccion.SUR
 
                 ponerPared = True
             Else
@@ -531,8 +531,8 @@ Public Class visorMundo
         Dim filaDibujado As Integer = repeticionFilas + getMinimaFilaVisible() - yInicio + 1
         Dim columnaDibujado As Integer = x - barHorizontal.Value
 
-        Dim opOesteYAnterior As Integer = 2
-        Dim opOesteYSiguiente As Integer = 8
+        Dim opOesteYAnterior As Integer = Direccion.ESTE
+        Dim opOesteYSiguiente As Integer = Direccion.OESTE
 
         Dim poner As Boolean = False
 
@@ -548,12 +548,12 @@ Public Class visorMundo
         filaDibujado = filaDibujado - 1
         For y As Integer = yInicio + 1 To yFin - 1
 
-            Dim cambiarMundo As Boolean = (mundoCompleto.paredes(x, y) And &H2) = 0
+            Dim cambiarMundo As Boolean = (mundoCompleto.paredes(x, y) And Direccion.ESTE) = 0
             Dim ponerPared As Boolean
             If cambiarMundo Then
 
-                mundoCompleto.paredes(x, y) += 2
-                mundoCompleto.paredes(x + 1, y) += 8
+                mundoCompleto.paredes(x, y) += Direccion.ESTE
+                mundoCompleto.paredes(x + 1, y) += Direccion.OESTE
 
                 ponerPared = True
             Else
@@ -658,9 +658,9 @@ Public Class visorMundo
 
         Dim beepers As Integer = mundoDibujado(fila, columna).beepers
 
-        ' "INF" is stored as UInt16.MaxValue, 65535.
+        ' "INF" is stored as Mundo.INFINITO, 65535.
         If txtBeepers.Text.ToUpper = "INF" Then
-            txtBeepers.Text = UInt16.MaxValue.ToString
+            txtBeepers.Text = Mundo.INFINITO.ToString
         End If
 
         ' Text that does not convert to a number leaves the cell's previous count.
@@ -834,10 +834,10 @@ Public Class visorMundo
             For j As Integer = 1 To repeticionColumnas
                 mundoDibujado(i, j).beepers = mundoCompleto.mundo(x, y)
 
-                mundoDibujado(i, j).cambiaPared(Direccion.NORTE, (mundoCompleto.paredes(x, y) And &H1) > 0)
-                mundoDibujado(i, j).cambiaPared(Direccion.SUR, (mundoCompleto.paredes(x, y) And &H4) > 0)
-                mundoDibujado(i, j).cambiaPared(Direccion.ESTE, (mundoCompleto.paredes(x, y) And &H2) > 0)
-                mundoDibujado(i, j).cambiaPared(Direccion.OESTE, (mundoCompleto.paredes(x, y) And &H8) > 0)
+                mundoDibujado(i, j).cambiaPared(Direccion.NORTE, (mundoCompleto.paredes(x, y) And Direccion.NORTE) > 0)
+                mundoDibujado(i, j).cambiaPared(Direccion.SUR, (mundoCompleto.paredes(x, y) And Direccion.SUR) > 0)
+                mundoDibujado(i, j).cambiaPared(Direccion.ESTE, (mundoCompleto.paredes(x, y) And Direccion.ESTE) > 0)
+                mundoDibujado(i, j).cambiaPared(Direccion.OESTE, (mundoCompleto.paredes(x, y) And Direccion.OESTE) > 0)
 
                 x += 1
             Next
